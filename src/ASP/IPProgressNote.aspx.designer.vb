@@ -7,6 +7,7 @@ Imports System.Web.UI.WebControls
 Namespace ASP
     Public Class emr_ipprogressnote_aspx
         Inherits Global.EMR_IPProgressNote
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object
@@ -500,7 +501,7 @@ Namespace ASP
             __ctrl.ID = "TxtPosted"
             CType(__ctrl, IAttributeAccessor).SetAttribute("class", "ForDisable")
             CType(__ctrl, IAttributeAccessor).SetAttribute("maxlength", "100")
-            CType(__ctrl, IAttributeAccessor).SetAttribute("style", "height: 20px;" & vbCrLf & "                                            width: 78%; max-height: 25px; width: 78%")
+            CType(__ctrl, IAttributeAccessor).SetAttribute("style", "height: 20px;" & vbCrLf & "                                            width: 78%; max-height: 25px;")
             Return __ctrl
         End Function
 
