@@ -16,7 +16,7 @@ dotnet build src/App.vbproj -nologo -v:q
 
 pg_ctlcluster 15 main start 2>/dev/null || true
 runuser -u postgres -- psql -q -v ON_ERROR_STOP=1 <<'SQL'
-DROP DATABASE IF EXISTS emr;
+DROP DATABASE IF EXISTS emr WITH (FORCE);
 DROP ROLE IF EXISTS emr;
 CREATE ROLE emr LOGIN PASSWORD 'emr';
 CREATE DATABASE emr OWNER emr;
