@@ -24,7 +24,8 @@ SQL
 PGPASSWORD=emr psql -q -v ON_ERROR_STOP=1 -h 127.0.0.1 -U emr emr -f db/schema.sql -f stubs/sample-data.sql
 
 if [ -f "$RUN_DIR/nginx.pid" ]; then nginx -p "$RUN_DIR" -c nginx.conf -s stop 2>/dev/null || true; fi
-pkill -f "fastcgi-mono-server4.*$FASTCGI_PORT" 2>/dev/null || true
+pkill -f "fastcgi-mono-server4.*:$FASTCGI_PORT" 2>/dev/null || true
+while pgrep -f "fastcgi-mono-server4.*:$FASTCGI_PORT" >/dev/null; do sleep 0.5; done
 mkdir -p "$RUN_DIR"
 cat > "$RUN_DIR/nginx.conf" <<CONF
 pid $RUN_DIR/nginx.pid;
@@ -50,5 +51,6 @@ for _ in $(seq 1 60); do
     curl -sf -o /dev/null "http://127.0.0.1:$EMR_PORT/Login.aspx" && break
     sleep 1
 done
+curl -sf -o /dev/null "http://127.0.0.1:$EMR_PORT/Login.aspx"
 D=$(date +%d/%m/%Y -d '5 days ago')
 echo "Serving: http://127.0.0.1:$EMR_PORT/EMR/IPProgressNote.aspx?pt_no=PT5001&DoCode=D001&IPNo=IP1001&Admitdate=$D&CvSlno=1&TrSlno=1"
