@@ -1,6 +1,6 @@
 Namespace Cylaza.Mediware.CAS.Core
     Public Class IPConsultDto
-        Public OpnKey As String = ""
+        Public OpnKey As String
         Public DoctorCode As String
         Public VisitSlNo As String
         Public PatientNo As String
