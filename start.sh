@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # Installs what is missing, builds, starts PostgreSQL, loads the schema and the sample data,
-# and serves src/ with fastcgi-mono-server4 behind nginx on 127.0.0.1:$EMR_PORT.
+# and serves src/ with fastcgi-mono-server4 behind nginx on 127.0.0.1:$EMR_PORT (nginx serves the datetimepicker CSS from node_modules).
 set -euo pipefail
 cd "$(dirname "$0")"
 EMR_PORT=${EMR_PORT:-8080}
@@ -36,6 +36,10 @@ http {
     server {
         listen 127.0.0.1:$EMR_PORT;
         root $PWD/src;
+        location = /CSS/jquery.datetimepicker.css {
+            alias $PWD/src/node_modules/jquery-datetimepicker/jquery.datetimepicker.css;
+            default_type text/css;
+        }
         location / {
             fastcgi_pass 127.0.0.1:$FASTCGI_PORT;
             include /etc/nginx/fastcgi_params;

@@ -612,7 +612,6 @@ Public Class EMR_IPProgressNote
         CmbDressing.Value = ""
         TxtRemarks.Value = ""
         TxtPrepeared.Value = ""
-        ChkDate.Value = ""
         TxtDate.Value = ""
         CmbDiet.Value = ""
         CmbPainScore.Value = ""

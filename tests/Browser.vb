@@ -46,6 +46,12 @@ Public Class Browser
         Return Values
     End Function
 
+    ' What the browser posts for the box Name once it is ticked: its value attribute, or "on" without one.
+    Public Function Ticked(ByVal Name As String) As String
+        Dim Value As Match = Regex.Match(Regex.Match(Html, "<input\s[^>]*name=""" & Name & """[^>]*>").Value, "\svalue=""([^""]*)""")
+        Return If(Value.Success, WebUtility.HtmlDecode(Value.Groups(1).Value), "on")
+    End Function
+
     ' Posts the form back as __doPostBack(Target) does; a change to Nothing leaves the field out, as an unchecked box.
     Public Function PostBack(ByVal Target As String, ByVal Changes As Dictionary(Of String, String)) As String
         Dim Values As Dictionary(Of String, String) = Fields()

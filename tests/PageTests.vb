@@ -82,9 +82,10 @@ Public Class PageTests
         OpenSignedIn(PageUrl(TestData.NewAdmission(PatientNo)))
         Assert.Contains("ShowError('Warning','Enter Notes')", SaveNote(""))
         Assert.Contains("ShowError('Warning','Select Prepared By')", SaveNote("a note", New Dictionary(Of String, String) From {{"hidTxtPrepearedCode", ""}}))
-        Assert.Contains("ShowError('Warning','Please Enter Valid Date Format')", SaveNote("a note", New Dictionary(Of String, String) From {{"ChkDate", "on"}, {"TxtDate", "31/02/2026 10:00:00 AM"}}))
+        Assert.Contains("ShowError('Warning','Please Enter Valid Date Format')", SaveNote("a note", New Dictionary(Of String, String) From {{"ChkDate", Web.Ticked("ChkDate")}, {"TxtDate", "31/02/2026 10:00:00 AM"}}))
         Dim Tomorrow As String = Date.Now.AddDays(1).ToString("dd/MM/yyyy hh:mm:ss tt", CultureInfo.InvariantCulture)
-        Assert.Contains("ShowError('Warning','Cannot Enter Future Date')", SaveNote("a note", New Dictionary(Of String, String) From {{"ChkDate", "on"}, {"TxtDate", Tomorrow}}))
+        Assert.Contains("ShowError('Warning','Cannot Enter Future Date')", SaveNote("a note", New Dictionary(Of String, String) From {{"ChkDate", Web.Ticked("ChkDate")}, {"TxtDate", Tomorrow}}))
+        Assert.True(Web.Fields().ContainsKey("ChkDate"))
         Assert.Equal(0, Regex.Matches(Web.Html, "<li ").Count)
     End Sub
 
