@@ -31,11 +31,10 @@ Public Class Browser
     ' The values the form would post: inputs, checked boxes, textareas and selected options.
     Public Function Fields() As Dictionary(Of String, String)
         Dim Values As New Dictionary(Of String, String)
-        For Each Input As Match In Regex.Matches(Html, "<input\s[^>]*>")
-            Dim Attributes As Dictionary(Of String, String) = Regex.Matches(Input.Value, "([\w-]+)=""([^""]*)""").Cast(Of Match).ToDictionary(Function(M) M.Groups(1).Value, Function(M) WebUtility.HtmlDecode(M.Groups(2).Value))
+        For Each Attributes As Dictionary(Of String, String) In Inputs()
             If Not Attributes.ContainsKey("name") OrElse Attributes("type") = "button" Then Continue For
             If (Attributes("type") = "checkbox" OrElse Attributes("type") = "radio") AndAlso Not Attributes.ContainsKey("checked") Then Continue For
-            Values(Attributes("name")) = If(Attributes.ContainsKey("value"), Attributes("value"), If(Attributes("type") = "checkbox", "on", ""))
+            Values(Attributes("name")) = PostedValue(Attributes)
         Next
         For Each Area As Match In Regex.Matches(Html, "<textarea name=""([^""]+)""[^>]*>(.*?)</textarea>", RegexOptions.Singleline)
             Values(Area.Groups(1).Value) = WebUtility.HtmlDecode(Area.Groups(2).Value.TrimStart(vbCr, vbLf))
@@ -46,10 +45,19 @@ Public Class Browser
         Return Values
     End Function
 
-    ' What the browser posts for the box Name once it is ticked: its value attribute, or "on" without one.
+    ' What the browser posts for the box Name once it is ticked.
     Public Function Ticked(ByVal Name As String) As String
-        Dim Value As Match = Regex.Match(Regex.Match(Html, "<input\s[^>]*name=""" & Name & """[^>]*>").Value, "\svalue=""([^""]*)""")
-        Return If(Value.Success, WebUtility.HtmlDecode(Value.Groups(1).Value), "on")
+        Return PostedValue(Inputs().First(Function(Attributes) Attributes.ContainsKey("name") AndAlso Attributes("name") = Name))
+    End Function
+
+    ' The attributes of each input on the page.
+    Private Function Inputs() As IEnumerable(Of Dictionary(Of String, String))
+        Return Regex.Matches(Html, "<input\s[^>]*>").Cast(Of Match).Select(Function(Input) Regex.Matches(Input.Value, "([\w-]+)=""([^""]*)""").Cast(Of Match).ToDictionary(Function(M) M.Groups(1).Value, Function(M) WebUtility.HtmlDecode(M.Groups(2).Value)))
+    End Function
+
+    ' An input's posted value: its value attribute, or "on" for a box without one.
+    Private Shared Function PostedValue(ByVal Attributes As Dictionary(Of String, String)) As String
+        Return If(Attributes.ContainsKey("value"), Attributes("value"), If(Attributes("type") = "checkbox", "on", ""))
     End Function
 
     ' Posts the form back as __doPostBack(Target) does; a change to Nothing leaves the field out, as an unchecked box.
