@@ -179,6 +179,7 @@ Public Class EMR_IPProgressNote
             End If
         Catch ex As Exception
             GenFn.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            RunScript("ShowError('Error','Failed to Load Progress Note.');", True)
         Finally
 
         End Try
