@@ -54,7 +54,6 @@ Public Class EMR_IPProgressNote
     Public serialno As Integer
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim GenFun As New GenFunction
         Dim OpnBll As New Cylaza.Mediware.CAS.Domain.OperationNotesBLL
         Dim dtOpnList As New DataTable
         Dim RowCnt As Integer
@@ -62,7 +61,7 @@ Public Class EMR_IPProgressNote
         Dim GenFn As New GenFunction
 
         Try
-            GenFun.CheckSession()
+            GenFn.CheckSession()
 
             If Request.Item("CvSlno") = "" Then
                 RunScript("$('#DivTreatment').hide();", True)
