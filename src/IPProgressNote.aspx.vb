@@ -333,7 +333,6 @@ Public Class EMR_IPProgressNote
             Dim ProgressDto As New Cylaza.Mediware.CAS.Core.IPProgressNotesDto
             Dim RoundsBll As New Cylaza.Mediware.CAS.Domain.IpPatientRoundsBLL
             Dim VistDto As New Cylaza.Mediware.CAS.Core.IPConsultDto
-            Dim IpConsultBll As New Cylaza.Mediware.CAS.Domain.IPConsultBLL
             Dim GenFn As New GenFunction
             Dim Admitdate As DateTime
             Dim objClinBll As New Cylaza.Mediware.CAS.Domain.IPDischargeBLL
@@ -521,15 +520,9 @@ Public Class EMR_IPProgressNote
         Dim GenFn As New GenFunction
 
         Dim strHtml As String = ""
-        Dim strDate As String = ""
         Dim strDtls As String = ""
         Dim sDtRoundsDate As String = ""
-        Dim firstval As String = ""
         Dim iteration As Integer
-
-        Dim IpConsultBll As New Cylaza.Mediware.CAS.Domain.IPConsultBLL
-
-        Dim IpAdmsnBll As New Cylaza.Mediware.CAS.Domain.InPatientBLL
 
         Try
 
@@ -572,7 +565,6 @@ Public Class EMR_IPProgressNote
                 If (hdnIrnSlno.Value <> "" AndAlso hdnIrnSlno.Value = IIf(IsDBNull(dtRounds.Rows(iteration)("IRN_SLNO")), "", dtRounds.Rows(iteration)("IRN_SLNO"))) And hdnOpnKey.Value = dtRounds.Rows(iteration)("OPN_KEY").ToString Then
 
                     strHtml = strHtml & " <li class='IPMenuActive' " & strDtls & ">"
-                    firstval = "1"
                 ElseIf hdnIrnSlno.Value = "" AndAlso iteration = 0 Then
                     strHtml = strHtml & " <li class='IPMenuActive' " & strDtls & " >"
                 Else
