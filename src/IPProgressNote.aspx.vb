@@ -340,7 +340,7 @@ Public Class EMR_IPProgressNote
             Dim dtClinParam As New DataTable
             Dim dtDischarge As New DataTable
             Dim DischargeDate As String
-            Dim datestring As Date
+            Dim graceEndDate As Date
             Dim datecompare As Date
             Dim DischargeStatus As String
             Dim currdate As Date
@@ -365,9 +365,9 @@ Public Class EMR_IPProgressNote
 
                         ' to convert into date format 
                         GenFn.ConvertToDate(DischargeDate, datecompare, "dd/MM/yyyy")
-                        datestring = datecompare.AddDays(Convert.ToInt32(gracedays))
+                        graceEndDate = datecompare.AddDays(Convert.ToInt32(gracedays))
 
-                        If Date.Compare(currdate, datecompare) >= 0 AndAlso Date.Compare(currdate, datestring) > 0 Then
+                        If Date.Compare(currdate, datecompare) >= 0 AndAlso Date.Compare(currdate, graceEndDate) > 0 Then
                             GenFn.RunScript(Me, "ShowError('Warning','Patient Note Not Edited After The Grace Day\'s.');", False)
                             RunScript("$('#btnNew,#btnEdit').attr('disabled', 'disabled'); $('#btSave,#btnCancel').removeAttr('disabled'); $('.ForDisable').removeAttr('disabled');", True)
                             Return False
